@@ -68,7 +68,7 @@ Public Class uiUploadAbsen
         End If
         Dim myDataSet As DataSet
         Dim BulanValue As String
-        Dim sr As StreamReader = File.OpenText(SheetName)
+        Dim sr As StreamReader = File.OpenText(txt_file.Text)
 
         Dim col() As String
         Dim myTable As DataTable
@@ -87,9 +87,7 @@ Public Class uiUploadAbsen
 
         S = sr.ReadLine()
 
-        ' The body runs before S is tested, so a header-only file still adds one row with an empty
-        ' first field.
-        Do
+        Do Until S Is Nothing
             ' Split does not honour quotes, so a comma inside a field shifts every later value
             ' into the wrong column.
             col = Split(S, ",")
@@ -102,7 +100,7 @@ Public Class uiUploadAbsen
             myTable.Rows.Add(myRow)
             S = sr.ReadLine()
             Console.WriteLine(S)
-        Loop Until S Is Nothing
+        Loop
 
         sr.Close()
 

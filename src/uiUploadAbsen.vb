@@ -45,7 +45,12 @@ Public Class uiUploadAbsen
     End Function
 
     Private Sub btnUpload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Upload.Click
-        Upload_salary()
+        Try
+            Upload_salary()
+        Catch ex As Exception
+            Cursor = Cursors.Arrow
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Dim tbl_Salary As DataTable
@@ -63,7 +68,13 @@ Public Class uiUploadAbsen
         Dim Hk, HL As String
 
         If txt_file.Text = "" Then
+            Cursor = Cursors.Arrow
             MsgBox("Path Not Found...")
+            Exit Function
+        End If
+        If obj_year.Text = "" Then
+            Cursor = Cursors.Arrow
+            MsgBox("Tahun Not Found...")
             Exit Function
         End If
         Dim myDataSet As DataSet
@@ -78,31 +89,33 @@ Public Class uiUploadAbsen
         myTable = myDataSet.Tables.Add("TheData")
         ' The first line is the header. Lookups below need the trimmed names NIK, q, menit, cuti
         ' and so on, and a missing name throws.
-        S = sr.ReadLine()
-        col = Split(S, ",")
-        Dim i As Integer
-        For i = 0 To col.GetUpperBound(0)
-            myTable.Columns.Add(col(i).Trim)
-        Next
-
-        S = sr.ReadLine()
-
-        Do Until S Is Nothing
-            ' Split does not honour quotes, so a comma inside a field shifts every later value
-            ' into the wrong column.
-            col = Split(S, ",")
-            myRow = myTable.NewRow()
-            ' A row with more fields than the header throws here. A row with fewer fields leaves
-            ' the rest as DBNull, which reads back as "" below.
-            For i = 0 To col.GetUpperBound(0)
-                myRow(i) = col(i).Trim
-            Next
-            myTable.Rows.Add(myRow)
+        Try
             S = sr.ReadLine()
-            Console.WriteLine(S)
-        Loop
+            col = Split(S, ",")
+            Dim i As Integer
+            For i = 0 To col.GetUpperBound(0)
+                myTable.Columns.Add(col(i).Trim)
+            Next
 
-        sr.Close()
+            S = sr.ReadLine()
+
+            Do Until S Is Nothing
+                ' Split does not honour quotes, so a comma inside a field shifts every later value
+                ' into the wrong column.
+                col = Split(S, ",")
+                myRow = myTable.NewRow()
+                ' A row with more fields than the header throws here. A row with fewer fields leaves
+                ' the rest as DBNull, which reads back as "" below.
+                For i = 0 To col.GetUpperBound(0)
+                    myRow(i) = col(i).Trim
+                Next
+                myTable.Rows.Add(myRow)
+                S = sr.ReadLine()
+                Console.WriteLine(S)
+            Loop
+        Finally
+            sr.Close()
+        End Try
 
         Dim a As Integer
         Dim b As Integer = 0
@@ -132,11 +145,11 @@ Public Class uiUploadAbsen
 
             DataFillFromCache(tbl, "empEmployeeSalary_SelectEmployee", NIK, "")
 
-            ' An unknown NIK only shows a warning and is counted in z. The row still goes on to
-            ' the save call below.
+            ' An unknown NIK shows a warning, is counted in z and is not saved.
             If tbl.Rows(0).Item("jumlah") = 0 Then
                 MsgBox("Data karyawan dengan NIK : " & NIK & " tidak ada")
                 z = z + 1
+                Continue For
             End If
 
             lbl_record.Visible = True
@@ -145,7 +158,7 @@ Public Class uiUploadAbsen
             lbl_record.Refresh()
             ' ValueMember makes this the month number 1 to 12, never the name.
             BulanValue = obj_month.SelectedValue
-            ' The year combo allows typing, so this is whatever text is shown, even if empty.
+            ' The year combo allows typing, so this is whatever text is shown.
             Periode = obj_year.Text
             ComponentId = txt_component_id.Text
             UserId = UserName
@@ -274,7 +287,7 @@ Public Class uiUploadAbsen
 
     Private Sub btn_browse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_browse.Click
         GetFile()
-        btn_Upload.Enabled = True
+        If txt_file.Text <> "" Then btn_Upload.Enabled = True
     End Sub
 
 #Region "Fungsi Tahun untuk Absen"

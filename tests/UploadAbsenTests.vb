@@ -122,18 +122,25 @@ Public Class UploadAbsenTests
                     [Is].EqualTo($"1001/{Now.Year + 2}/3/20.00/30000.00/10004/tester,1002/{Now.Year + 2}/3/21.00/15000.00/10004/tester"))
         Assert.That(CType(screen.DgvSalary.DataSource, DataTable).Rows.Count, [Is].EqualTo(3))
         Assert.That(screen.DgvSalary.Visible, [Is].True)
+
+        'An unknown NIK is not sent: with no service to answer, the upload still ends
+        messages.Clear()
+        screen.wsDataset.Url = "http://localhost:1/"
+        Upload(HEADER, "9999,18,0,0,1,0,0,18,12,0,12,0,0,0,0")
+        Assert.That(messages, [Is].EqualTo({"Data karyawan dengan NIK : 9999 tidak ada", "Berhasil upload 0 data dan 1 data tidak dapat diupload"}))
     End Sub
 
     <Test>
     Public Sub Upload_RefusedRow_StopsWithCannotSaveData()
-        Assert.That(Sub() Upload(HEADER, "1001,x,15,1,0,0,0,20,12,3,9,2,50000,4,30000", "1002,21,5,0,0,1,0,21,12,1,11,1,25000,2,15000"),
-                    Throws.Exception.With.Message.EqualTo("Cannot Save Data"))
+        Upload(HEADER, "1001,x,15,1,0,0,0,20,12,3,9,2,50000,4,30000", "1002,21,5,0,0,1,0,21,12,1,11,1,25000,2,15000")
+        Assert.That(messages, [Is].EqualTo({"Cannot Save Data"}))
+        Assert.That(screen.Cursor, [Is].EqualTo(Cursors.Arrow))
         Assert.That(Query("SELECT COUNT(*) FROM absen"), [Is].EqualTo(0))
         Assert.That(screen.DgvSalary.Visible, [Is].False)
     End Sub
 
     <Test>
-    Public Sub Upload_EmptyPathOrHeaderOnly_SavesNothing()
+    Public Sub Upload_EmptyPathYearOrHeaderOnly_SavesNothing()
         screen.txt_file.Text = ""
         screen.btn_Upload.Enabled = True
         Click(screen.btn_Upload)
@@ -143,6 +150,12 @@ Public Class UploadAbsenTests
         Upload(HEADER)
         Assert.That(messages, [Is].EqualTo({"Berhasil upload 0 data dan 0 data tidak dapat diupload"}))
         Assert.That(CType(screen.DgvSalary.DataSource, DataTable).Rows.Count, [Is].EqualTo(0))
+
+        messages.Clear()
+        IO.File.WriteAllLines(screen.txt_file.Text, {HEADER, "1001,20,15,1,0,0,0,20,12,3,9,2,50000,4,30000"})
+        screen.obj_year.SelectedIndex = -1
+        Click(screen.btn_Upload)
+        Assert.That(messages, [Is].EqualTo({"Tahun Not Found..."}))
         Assert.That(Query("SELECT COUNT(*) FROM absen"), [Is].EqualTo(0))
     End Sub
 End Class

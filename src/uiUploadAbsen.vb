@@ -59,10 +59,8 @@ Public Class uiUploadAbsen
         Cursor = Cursors.WaitCursor
 
         Dim NIK, Periode As String
-        Dim tbl_Salary As New DataTable
         Dim cuti, tk, hdr, hakcuti, dipakai As String
         Dim sisacuti, shift, uangshift, jmljamlembur, uangmknlembur, sakit, izin As String
-        Dim missingnik As New List(Of String)
 
 
         Dim Hk, HL As String
@@ -216,19 +214,14 @@ Public Class uiUploadAbsen
     Friend Function Open_Component(ByRef salary_id As String) As Object
 
         Dim objF As New dlgSelect_Component
-        Dim objResult As Object
-        Dim str_searchField As String
 
-        str_searchField = salary_id
         objF.ShowInTaskbar = False
         objF.StartPosition = FormStartPosition.CenterParent
         objF.MinimizeBox = False
         objF.MaximizeBox = False
 
         objF.dlgSetDataRequirement(salary_id)
-        objResult = objF.OpenDialog(Me, Me, "")
-
-        Return objResult
+        Return objF.OpenDialog(Me, Me, "")
     End Function
 
 #End Region
@@ -253,8 +246,6 @@ Public Class uiUploadAbsen
 #End Region
 
     Private Sub uiUploadSalary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim dt_tmp As New DataTable
-
         LoadYears(2, obj_year)
         ' The service URL must be set before any call on wsDataset.
         wsDataset.Url = ServiceUrl
@@ -298,8 +289,6 @@ Public Class uiUploadAbsen
     ''' </summary>
     Private Sub LoadYears(ByVal years As Integer, ByVal cmb As ComboBox)
         'Declaration of local Variables
-        Dim currentyear As New Date
-        currentyear = Date.Now  'get current date
         Dim intMaxYear, intMinYear As Integer
 
         'Get Maxyear & MinYear

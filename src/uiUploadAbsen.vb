@@ -211,7 +211,7 @@ Public Class uiUploadAbsen
     End Function
 
 
-    Friend Function Open_Component(ByRef salary_id As String) As Object
+    Friend Function Open_Component(ByRef salary_name As String) As Object
 
         Dim objF As New dlgSelect_Component
 
@@ -220,7 +220,7 @@ Public Class uiUploadAbsen
         objF.MinimizeBox = False
         objF.MaximizeBox = False
 
-        objF.dlgSetDataRequirement(salary_id)
+        objF.dlgSetDataRequirement(salary_name)
         Return objF.OpenDialog(Me, Me, "")
     End Function
 
@@ -245,7 +245,7 @@ Public Class uiUploadAbsen
 
 #End Region
 
-    Private Sub uiUploadSalary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub uiUploadAbsen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadYears(2, obj_year)
         ' The service URL must be set before any call on wsDataset.
         wsDataset.Url = ServiceUrl
